@@ -94,6 +94,7 @@ Public Class HELPInformationScreen
         MailMessage.[To].Add("support@supportdesk.example")
         MailMessage.From = New System.Net.Mail.MailAddress("mailer@supportdesk.example")
         MailMessage.Subject = strClientName + ": " + strContactStatus
+        MailMessage.Body = ""
         ' All four files must exist or building the attachment fails before anything is sent.
         MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientInfoFile))
         MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientIssueFile))
