@@ -3,19 +3,6 @@
 ' it makes for smtp.1and1.com, accepts the login, and stores each message it receives whole as a
 ' .eml file in the folder named by its first argument (the certificate is kept there as well).
 
-Imports System.Buffers
-Imports System.IO
-Imports System.Net
-Imports System.Security.Authentication
-Imports System.Security.Cryptography
-Imports System.Security.Cryptography.X509Certificates
-Imports System.Threading
-Imports SmtpServer
-Imports SmtpServer.Authentication
-Imports SmtpServer.ComponentModel
-Imports SmtpServer.Protocol
-Imports SmtpServer.Storage
-
 Module Program
 
     Const HostName As String = "smtp.1and1.com"
