@@ -26,12 +26,13 @@ Module Program
         Call New SmtpServer.SmtpServer(Options, Services).StartAsync(CancellationToken.None).Wait()
     End Sub
 
-    ' Made once and kept, so that the trust given to it by cert-sync lasts across restarts.
+    ' Made once and kept, so that the trust given to it by cert-sync lasts across restarts. Each one
+    ' made has a subject of its own, so that cert-sync replaces the trust of an earlier one.
     Private Function ServerCertificate(Folder As String) As X509Certificate2
         Dim PfxFile As String = Path.Combine(Folder, HostName & ".pfx")
         If Not File.Exists(PfxFile) Then
             Using Key = RSA.Create(2048)
-                Dim Request As New CertificateRequest("CN=" & HostName, Key, HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
+                Dim Request As New CertificateRequest("CN=" & HostName & ", OU=" & Guid.NewGuid().ToString("N"), Key, HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
                 Dim Names As New SubjectAlternativeNameBuilder()
                 Names.AddDnsName(HostName)
                 Request.CertificateExtensions.Add(Names.Build())
