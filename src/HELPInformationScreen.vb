@@ -44,23 +44,24 @@ Public Class HELPInformationScreen
 
         ' Opened in append mode, so each run adds a timestamped block and the mailed file holds
         ' every earlier run as well.
-        Dim writeClientPrograms As IO.StreamWriter = New IO.StreamWriter(ClientProgramsFile, True)
+        Using writeClientPrograms As IO.StreamWriter = New IO.StreamWriter(ClientProgramsFile, True)
 
-        writeClientPrograms.WriteLine(DateTime.UtcNow)
+            writeClientPrograms.WriteLine(DateTime.UtcNow)
 
-        ' Win32_Product can take a long time, which is why this runs from BackgroundPrograms while
-        ' the user fills in the form.
-        Dim GetInstalledProgramsQuery As New ManagementObjectSearcher("Select * from Win32_Product")
-        ListOfInstalledPrograms = GetInstalledProgramsQuery.Get()
+            ' Win32_Product can take a long time, which is why this runs from BackgroundPrograms while
+            ' the user fills in the form.
+            Dim GetInstalledProgramsQuery As New ManagementObjectSearcher("Select * from Win32_Product")
+            ListOfInstalledPrograms = GetInstalledProgramsQuery.Get()
 
-        For Each InstalledPrograms In ListOfInstalledPrograms
+            For Each InstalledPrograms In ListOfInstalledPrograms
 
-            writeClientPrograms.WriteLine(InstalledPrograms.ToString())
+                writeClientPrograms.WriteLine(InstalledPrograms.ToString())
 
-        Next
+            Next
 
-        writeClientPrograms.Close()
-        writeClientPrograms.Dispose()
+            writeClientPrograms.Close()
+            writeClientPrograms.Dispose()
+        End Using
 
 
     End Sub
@@ -90,23 +91,25 @@ Public Class HELPInformationScreen
 
     Private Sub EMail()
 
-        Dim MailMessage = New System.Net.Mail.MailMessage()
-        MailMessage.[To].Add("support@supportdesk.example")
-        MailMessage.From = New System.Net.Mail.MailAddress("mailer@supportdesk.example")
-        MailMessage.Subject = strClientName + ": " + strContactStatus
-        MailMessage.Body = ""
-        ' All four files must exist or building the attachment fails before anything is sent.
-        MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientInfoFile))
-        MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientIssueFile))
-        MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientProgramsFile))
-        MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientServicesFile))
+        Using MailMessage = New System.Net.Mail.MailMessage()
+            MailMessage.[To].Add("support@supportdesk.example")
+            MailMessage.From = New System.Net.Mail.MailAddress("mailer@supportdesk.example")
+            MailMessage.Subject = strClientName + ": " + strContactStatus
+            MailMessage.Body = ""
+            ' All four files must exist or building the attachment fails before anything is sent.
+            MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientInfoFile))
+            MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientIssueFile))
+            MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientProgramsFile))
+            MailMessage.Attachments.Add(New System.Net.Mail.Attachment(ClientServicesFile))
 
-        Dim Smtp = New System.Net.Mail.SmtpClient()
-        Smtp.Host = "smtp.1and1.com"
-        Smtp.Credentials = New System.Net.NetworkCredential("mailer@supportdesk.example", "YOUR_SMTP_PASSWORD")
-        Smtp.EnableSsl = True
-        Smtp.Port = 587
-        Smtp.Send(MailMessage)
+            Using Smtp = New System.Net.Mail.SmtpClient()
+                Smtp.Host = "smtp.1and1.com"
+                Smtp.Credentials = New System.Net.NetworkCredential("mailer@supportdesk.example", "YOUR_SMTP_PASSWORD")
+                Smtp.EnableSsl = True
+                Smtp.Port = 587
+                Smtp.Send(MailMessage)
+            End Using
+        End Using
     End Sub
 
     Private Sub Send_Click(sender As Object, e As EventArgs) Handles Send.Click
@@ -194,15 +197,21 @@ Public Class HELPInformationScreen
         ' Setup to make a background call to collect program data while
         ' waiting on the user
         getProgramsComplete = False
-        DocumentPrograms()
-        getProgramsComplete = True
+        Try
+            DocumentPrograms()
+        Finally
+            getProgramsComplete = True
+        End Try
 
     End Sub
 
     Private Sub BackgroundServices_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundServices.DoWork
         getServicesComplete = False
-        DocumentServices()
-        getServicesComplete = True
+        Try
+            DocumentServices()
+        Finally
+            getServicesComplete = True
+        End Try
 
     End Sub
 

@@ -154,6 +154,26 @@ Public Class HelpDeskTests
         Assert.True(Screen.IsDisposed)
     End Sub
 
+    ' The programs file is held by another program while the inventory runs, so that worker fails.
+    <Fact>
+    Public Sub SendStillMailsWhenAnInventoryWorkerFailed()
+        File.WriteAllLines("clientinfo.txt", ClientInfo)
+        Dim MailedBefore As String() = Directory.GetFiles(Mailbox, "*.eml")
+        Using InUse As New FileStream("ClientPrograms.txt", FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            ShowMainScreen()
+            WaitForWorkers()
+        End Using
+        Dim Deadline As DateTime = DateTime.Now.AddMinutes(1)
+        AddHandler Screen.BusyIndicator.VisibleChanged,
+            Sub()
+                If DateTime.Now > Deadline Then Throw New TimeoutException("Send still waits for the inventory")
+            End Sub
+        Screen.Send.PerformClick()
+
+        Assert.Single(Directory.GetFiles(Mailbox, "*.eml").Except(MailedBefore))
+        Assert.True(Screen.IsDisposed)
+    End Sub
+
     <Fact>
     Public Sub CancelClosesTheMainScreenWithoutSending()
         File.WriteAllLines("clientinfo.txt", ClientInfo)
