@@ -223,7 +223,7 @@ Public Class HELPInformationScreen
         BusyIndicator.Visible = True
         BusyIndicator.Value = BusyIndicator.Minimum
 
-        For loopCount = 0 To 600
+        For loopCount = BusyIndicator.Minimum To BusyIndicator.Maximum
             BusyIndicator.Value = loopCount
             System.Threading.Thread.Sleep(10)
         Next
