@@ -58,9 +58,6 @@ Public Class HELPInformationScreen
                 writeClientPrograms.WriteLine(InstalledPrograms.ToString())
 
             Next
-
-            writeClientPrograms.Close()
-            writeClientPrograms.Dispose()
         End Using
 
 
